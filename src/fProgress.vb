@@ -41,17 +41,17 @@ Public Class fProgress
 		'' then try to uninstall the current Addin
 		
 		'' But first, check whether another msiexec process is running, because we will be waiting for that to finish
-		Dim msiApp() As Process = Process.GetProcessesByName("msiexec.exe")
+		Dim msiApp() As Process = Process.GetProcessesByName("msiexec")
 		If msiApp.Count > 0 Then
 			Threading.Thread.Sleep(2000) ' it could be just about to exit, so wait for a couple of seconds
 		End If
-		msiApp = Process.GetProcessesByName("msiexec.exe") ' re-run the process check
+		msiApp = Process.GetProcessesByName("msiexec") ' re-run the process check
 		If msiApp.Count > 0 Then
 			Threading.Thread.Sleep(2000) ' it could be just about to exit, so wait for another two seconds
 		End If
 
 		' and if it's still running by this point, we'll kill it.
-		msiApp = Process.GetProcessesByName("msiexec.exe") ' re-run the process check
+		msiApp = Process.GetProcessesByName("msiexec") ' re-run the process check
 		If msiApp.Count > 0 Then
 			For Each PID In msiApp
 				PID.Kill()

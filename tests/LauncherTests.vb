@@ -42,6 +42,18 @@ Public Class LauncherTests
         Assert.Equal(0, Run(Nothing, Removals))
     End Sub
 
+    <Fact>
+    Public Sub HangingMsiexecIsEndedBeforeTheRemovals()
+        Using msiexec = StartSleeping("msiexec")
+            Try
+                Run("Outlook.Application.14", Removals.Concat({"Office2010\Setup.exe", RemoveSelf}))
+                Assert.True(msiexec.HasExited)
+            Finally
+                If Not msiexec.HasExited Then msiexec.Kill()
+            End Try
+        End Using
+    End Sub
+
     ' Runs the launcher with CurVer's value curVer (Nothing: no Outlook key), answers its message
     ' boxes, checks that installer.log comes to hold the expected lines, and returns the count of
     ' messages.
