@@ -59,8 +59,8 @@ Public Class LauncherTests
     ' messages.
     Private Shared Function Run(curVer As String, expected As IEnumerable(Of String)) As Integer
         Dim registry = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Dim key = Path.Combine(registry, "ClassesRoot/outlook.application/curver")
         If curVer IsNot Nothing Then
+            Dim key = Path.Combine(registry, "ClassesRoot/outlook.application/curver")
             Directory.CreateDirectory(key)
             File.WriteAllText(Path.Combine(key, "values.xml"), "<values><value name="""" type=""string"">" & curVer & "</value></values>")
         End If
