@@ -24,12 +24,14 @@ Module MainModule
             End
         End If
 
+        Dim rkParent As RegistryKey = rkApp
         Try
             rkApp = rkApp.OpenSubKey("CurVer", RegistryKeyPermissionCheck.ReadSubTree)
         Catch Excep As Exception
             Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", Microsoft.VisualBasic.AppWinStyle.Hide, False)
             End
         End Try
+        rkParent.Close()
 
         If rkApp Is Nothing Then
             End
@@ -45,6 +47,7 @@ Module MainModule
         Catch Excep As Exception
 
         End Try
+        rkApp.Close()
 
         'lngVersionNumber refers to the office version number
         Select Case True

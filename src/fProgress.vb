@@ -82,6 +82,7 @@ Public Class fProgress
 			End
 		End If
 
+		Dim OutlookApplication As RegistryKey = Outlook
 		Try
 			Outlook = Outlook.OpenSubKey("CurVer", RegistryKeyPermissionCheck.ReadSubTree)
 		Catch ex As Exception
@@ -89,6 +90,7 @@ Public Class fProgress
 
 			End
 		End Try
+		OutlookApplication.Close()
 		If Outlook Is Nothing Then
 			End
 		End If
@@ -102,6 +104,7 @@ Public Class fProgress
 		Catch ex As Exception
 
 		End Try
+		Outlook.Close()
 
 		' Cases are checked in order, so 12 and 13 reach the Office2007 setup only after 11 has
 		' been handled.
