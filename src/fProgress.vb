@@ -5,7 +5,7 @@ Public Class fProgress
 	Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
 		' The timer is turned off first so this sequence runs only once, five seconds after the
 		' form opens.
-		Timer1.Enabled = 0
+		Timer1.Enabled = False
 
 
 		'' First close any Office apps currently open
@@ -14,7 +14,7 @@ Public Class fProgress
 		' waiting, before the form closes.
 		If olApp.Count > 0 Then
 			MsgBox("Microsoft Outlook is currently active. Please close Office applications before running this installation")
-			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", 0)
+			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", AppWinStyle.Hide)
 			Me.Close()
 			Exit Sub
 		End If
@@ -22,7 +22,7 @@ Public Class fProgress
 		Dim wdApp() As Process = Process.GetProcessesByName("winword")
 		If wdApp.Count > 0 Then
 			MsgBox("Microsoft Word is currently active. Please close Office applications before running this installation")
-			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", 0)
+			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", AppWinStyle.Hide)
 			Me.Close()
 			Exit Sub
 		End If
@@ -30,12 +30,12 @@ Public Class fProgress
 		Dim exApp() As Process = Process.GetProcessesByName("excel")
 		If exApp.Count > 0 Then
 			MsgBox("Microsoft Excel is currently active. Please close Office applications before running this installation")
-			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", 0)
+			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", AppWinStyle.Hide)
 			Me.Close()
 			Exit Sub
 		End If
 
-		pbCheckingOffice.Visible = 1
+		pbCheckingOffice.Visible = True
 		' DoEvents lets the tick image repaint before the blocking waits below.
 		Application.DoEvents()
 		'' then try to uninstall the current Addin
@@ -59,11 +59,11 @@ Public Class fProgress
 		End If
 
 		' Now run the uninstall of previous versions
-		Shell("msiexec /quiet /x{4A61D8C1-99FF-4944-9D6F-C55D94B08BB4}", 0, True) ' PPaddin_revA
-		Shell("msiexec /quiet /x{DAF617F1-4E72-469A-AFC8-6087BA022591}", 0, True)
-		Shell("msiexec /quiet /x{A8F13D81-472E-437A-834A-8A9388106611}", 0, True)
-		Shell("msiexec /quiet /x{45BDF7DA-167D-419E-A899-CA56BDA0FE85}", 0, True)
-		pbUninstalling.Visible = 1
+		Shell("msiexec /quiet /x{4A61D8C1-99FF-4944-9D6F-C55D94B08BB4}", AppWinStyle.Hide, True) ' PPaddin_revA
+		Shell("msiexec /quiet /x{DAF617F1-4E72-469A-AFC8-6087BA022591}", AppWinStyle.Hide, True)
+		Shell("msiexec /quiet /x{A8F13D81-472E-437A-834A-8A9388106611}", AppWinStyle.Hide, True)
+		Shell("msiexec /quiet /x{45BDF7DA-167D-419E-A899-CA56BDA0FE85}", AppWinStyle.Hide, True)
+		pbUninstalling.Visible = True
 		Application.DoEvents()
 
 		'' check Office version and install appropriate version if required
@@ -73,7 +73,7 @@ Public Class fProgress
 		Try
 			Outlook = Registry.ClassesRoot.OpenSubKey("Outlook.Application")
 		Catch ex As Exception
-			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", 0)
+			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", AppWinStyle.Hide)
 
 			End
 		End Try
@@ -86,7 +86,7 @@ Public Class fProgress
 		Try
 			Outlook = Outlook.OpenSubKey("CurVer", RegistryKeyPermissionCheck.ReadSubTree)
 		Catch ex As Exception
-			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", 0)
+			Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", AppWinStyle.Hide)
 
 			End
 		End Try
@@ -116,20 +116,20 @@ Public Class fProgress
 				' and is waited for.
 				Me.WindowState = FormWindowState.Minimized
 				Application.DoEvents()
-				Shell("Office2003\Setup.exe", 1, True)
+				Shell("Office2003\Setup.exe", AppWinStyle.NormalFocus, True)
 			Case officeBaseInstall < 14
 				Me.WindowState = FormWindowState.Minimized
 				Application.DoEvents()
-				Shell("Office2007\Setup.exe", 1, True)
+				Shell("Office2007\Setup.exe", AppWinStyle.NormalFocus, True)
 			Case officeBaseInstall = 14
 				Me.WindowState = FormWindowState.Minimized
 				Application.DoEvents()
-				Shell("Office2010\Setup.exe", 1, True)
+				Shell("Office2010\Setup.exe", AppWinStyle.NormalFocus, True)
 			Case officeBaseInstall > 14 ' use the most recent supported Office version in this case
 				MsgBox("Office version later than 2010")
 				Me.WindowState = FormWindowState.Minimized
 				Application.DoEvents()
-				Shell("Office2010\Setup.exe", 1, True)
+				Shell("Office2010\Setup.exe", AppWinStyle.NormalFocus, True)
 		End Select
 
 		'' then close this dialog
@@ -138,7 +138,7 @@ Public Class fProgress
 
 
 		' Not waited for, so the form closes while the removal runs.
-		Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", 0) ' Remove self from programs list
+		Shell("msiexec /quiet /x{DC83AD92-3101-40F2-BEB8-367784C6669E}", AppWinStyle.Hide) ' Remove self from programs list
 
 		Me.Close()
 
