@@ -53,8 +53,8 @@ Public Class fProgress
 		' and if it's still running by this point, we'll kill it.
 		msiApp = Process.GetProcessesByName("msiexec") ' re-run the process check
 		If msiApp.Count > 0 Then
-			For Each PID In msiApp
-				PID.Kill()
+			For Each msiProcess In msiApp
+				msiProcess.Kill()
 			Next
 		End If
 
